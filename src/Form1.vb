@@ -572,4 +572,92 @@ Partial Public Class Form1
         Call dshclicked()
 
     End Sub
+
+    ''' <summary>
+    ''' Each note's toggler flips that note's flag and repaints, so every tile, toggle and piano key
+    ''' of the note follows it.
+    ''' </summary>
+    Sub eclicked()
+        enote = Not enote
+        showme()
+    End Sub
+
+    Sub fclicked()
+        f = Not f
+        showme()
+    End Sub
+
+    Sub fshclicked()
+        fsh = Not fsh
+        showme()
+    End Sub
+
+    Sub gclicked()
+        g = Not g
+        showme()
+    End Sub
+
+    Sub gshclicked()
+        gsh = Not gsh
+        showme()
+    End Sub
+
+    Sub aclicked()
+        a = Not a
+        showme()
+    End Sub
+
+    Sub ashclicked()
+        ash = Not ash
+        showme()
+    End Sub
+
+    Sub bclicked()
+        b = Not b
+        showme()
+    End Sub
+
+    Sub cclicked()
+        c = Not c
+        showme()
+    End Sub
+
+    Sub cshclicked()
+        csh = Not csh
+        showme()
+    End Sub
+
+    Sub dclicked()
+        d = Not d
+        showme()
+    End Sub
+
+    Sub dshclicked()
+        dsh = Not dsh
+        showme()
+    End Sub
+
+    ''' <summary>
+    ''' Clears every note and repaints.
+    ''' </summary>
+    Sub reset()
+        enote = False : f = False : fsh = False : g = False : gsh = False : a = False
+        ash = False : b = False : c = False : csh = False : d = False : dsh = False
+        showme()
+    End Sub
+
+    ''' <summary>
+    ''' Moves every marked note n semitones up in the E-to-D# order, wrapping from D# to E, so 11
+    ''' is a half step down and 10 a whole step down, and repaints.
+    ''' </summary>
+    Sub transup(ByVal n As Integer)
+        Dim notes() As Boolean = {enote, f, fsh, g, gsh, a, ash, b, c, csh, d, dsh}
+        Dim moved(11) As Boolean
+        For i As Integer = 0 To 11
+            moved((i + n) Mod 12) = notes(i)
+        Next
+        enote = moved(0) : f = moved(1) : fsh = moved(2) : g = moved(3) : gsh = moved(4) : a = moved(5)
+        ash = moved(6) : b = moved(7) : c = moved(8) : csh = moved(9) : d = moved(10) : dsh = moved(11)
+        showme()
+    End Sub
 End Class
