@@ -15,7 +15,6 @@ Partial Public Class Form1
     Dim starttone As String
 
 
-    Public Declare Sub Sleep Lib "kernel32" Alias "Sleep" (ByVal dwMilliseconds As Long)
 
     Friend WithEvents Label19 As System.Windows.Forms.Label
     Friend WithEvents MenuItem36 As System.Windows.Forms.MenuItem
