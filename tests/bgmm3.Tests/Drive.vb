@@ -28,6 +28,9 @@ Public MustInherit Class Drive
         install.EnvironmentVariables("BGMM_DRIVE") = Root
         Process.Start(install).WaitForExit()
         Environment.CurrentDirectory = Root
+        ' A file dialog whose last folder (an earlier test's drive) is gone falls back to the
+        ' Desktop folder, and refuses every name while that folder is missing.
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
         AddHandler answerer.Tick, AddressOf Answer
         answerer.Start()
     End Sub
@@ -56,18 +59,19 @@ Public MustInherit Class Drive
     End Function
 
     Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
-        For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            Select Case open.GetType().Name
-                Case "MessageBoxForm"
-                    Dim text As FieldInfo = open.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                    Messages.Add(open.Text & ": " & CStr(text.GetValue(open)))
-                    open.Close()
-                Case "DialogForm"
-                    Dim found As New List(Of Control)
-                    Collect(open, found)
-                    found.OfType(Of ComboBox)().ElementAt(1).Text = FilePath
-                    found.OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
-            End Select
+        Dim open As List(Of Form) = Application.OpenForms.Cast(Of Form)().ToList()
+        For Each box As Form In open.Where(Function(f) f.GetType().Name = "MessageBoxForm")
+            Dim text As FieldInfo = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Messages.Add(box.Text & ": " & CStr(text.GetValue(box)))
+            box.Close()
+            Return
+        Next
+        For Each dialog As Form In open.Where(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible)
+            Dim found As New List(Of Control)
+            Collect(dialog, found)
+            found.OfType(Of ComboBox)().ElementAt(1).Text = FilePath
+            Dim ok As Button = found.OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open")
+            dialog.BeginInvoke(New MethodInvoker(AddressOf ok.PerformClick))
         Next
     End Sub
 
