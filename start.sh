@@ -18,4 +18,5 @@ done
 [ "$1" = --install-only ] && exit 0
 dotnet build "$top/src/bgmm3.vbproj" -c Release -nologo -v q
 cd "$drive"
+[ -e /dev/snd ] || export ALSA_CONFIG_PATH="$top/stubs/asound.conf"
 MONO_IOMAP=all exec mono "$top/src/bin/Release/net48/bgmm3.exe"

@@ -12,6 +12,7 @@ dotnet build tests/bgmm3.Tests -nologo -v q
 out=$(mktemp)
 trap 'rm -f "$out"' EXIT
 status=0
+export ALSA_CONFIG_PATH="$PWD/stubs/asound.conf"
 MONO_IOMAP=all dotnet test tests/bgmm3.Tests --no-build -nologo 2>&1 | tee "$out" || status=$?
 sed -n 's/.*Failed: *\([0-9]*\), Passed: *\([0-9]*\),.*/\2 passed, \1 failed/p' "$out"
 exit $status

@@ -4,9 +4,14 @@
 ''' </summary>
 Public Class SoundClass
     Public Sub PlaySoundFile(ByVal filename As String)
-        If System.IO.File.Exists(filename) Then
-            Dim player As New System.Media.SoundPlayer(filename)
-            player.Play()
-        End If
+        Dim sound() As Byte
+        Try
+            ' Read through a file stream, which takes the Windows-style paths that the program uses.
+            sound = System.IO.File.ReadAllBytes(filename)
+        Catch ex As System.IO.IOException
+            Return
+        End Try
+        Dim player As New System.Media.SoundPlayer(New System.IO.MemoryStream(sound))
+        player.Play()
     End Sub
 End Class
