@@ -567,6 +567,18 @@ Partial Public Class Form1
         End If
     End Sub
     ''' <summary>
+    ''' Checks the typed code at every change: regvalue keeps the text, cv(1 to 15) its characters'
+    ''' codes (0 past its end), and vplayer compares them with the stored codes.
+    ''' </summary>
+    Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
+        regvalue = TextBox1.Text
+        ReDim cv(15)
+        For i As Integer = 1 To Math.Min(15, Len(regvalue))
+            cv(i) = AscW(Mid(regvalue, i, 1))
+        Next
+        vplayer()
+    End Sub
+    ''' <summary>
     ''' This layout differs from writeusefile at bytes c, f and h (185, 10 and 185). Byte f still
     ''' goes through checkreg's decrement on later starts.
     ''' </summary>

@@ -168,6 +168,10 @@ Partial Public Class Form1
     End Function
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Stand-in for the five stored registration codes, which are the maker's and not in this
+        ' source: it refuses every code, as -1 is no typed character's code.
+        cvsa = Enumerable.Repeat(-1, 16).ToArray()
+        cvsb = cvsa : cvsc = cvsa : cvsd = cvsa : cvse = cvsa
         checkreg()
         showme()
     End Sub
