@@ -1,11 +1,11 @@
 #!/bin/bash
-# Test command: installs what is missing (Debian's mono-complete and xvfb), builds, and runs the
-# tests under Mono, inside Xvfb when there is no display.
+# Test command: installs what is missing (Debian's mono-complete, xvfb and xauth), builds, and
+# runs the tests under Mono, inside Xvfb when there is no display.
 set -e -o pipefail
 cd "$(dirname "$0")"
-if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null; then
+if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command -v xauth >/dev/null; then
     apt-get update -qq
-    DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete xvfb >/dev/null
+    DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete xvfb xauth >/dev/null
 fi
 [ -n "$DISPLAY" ] || exec xvfb-run -a -s "-screen 0 1280x1024x24" "$0" "$@"
 dotnet build tests/bgmm3.Tests -nologo -v q
