@@ -60,12 +60,14 @@ Public MustInherit Class Drive
 
     Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
         Dim open As List(Of Form) = Application.OpenForms.Cast(Of Form)().ToList()
-        For Each box As Form In open.Where(Function(f) f.GetType().Name = "MessageBoxForm")
+        ' A message box goes first: one can stand over a file dialog and hold it up.
+        Dim box As Form = open.FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+        If box IsNot Nothing Then
             Dim text As FieldInfo = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
             Messages.Add(box.Text & ": " & CStr(text.GetValue(box)))
             box.Close()
             Return
-        Next
+        End If
         For Each dialog As Form In open.Where(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible)
             Dim found As New List(Of Control)
             Collect(dialog, found)
