@@ -47,7 +47,7 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Lays out the window: the fretboard (frets 0 to 12 left to right, strings B G D A E top to
+    ''' Lays out the window: the fretboard (frets 0 to 12 left to right, strings G D A E B top to
     ''' bottom), the fret markers below it, the twelve note toggles, the piano octave, the tool
     ''' buttons, the play picture, the date, the file labels, the key entry and the menus.
     ''' </summary>
@@ -101,7 +101,7 @@ Partial Public Class Form1
         Button105 = NewButton("Transpose down a half step", 370, 262, 170, 28)
         Button106 = NewButton("Clear all notes", 370, 294, 170, 28)
         Button120 = NewButton("Write trial file", 370, 326, 170, 28)
-        Label16 = New Label : Place(Label16, "Play the scale:", 560, 230, 100, 20)
+        Label16 = New Label : Place(Label16, "Play the scale:", 548, 230, 90, 20)
         PictureBox1 = New PictureBox : Place(PictureBox1, "", 560, 252, 60, 60)
         PictureBox1.BackColor = Color.ForestGreen
         PictureBox1.Cursor = Cursors.Hand
@@ -156,7 +156,8 @@ Partial Public Class Form1
 
     Private Function Tile(ByVal fret As Integer, ByVal stringNumber As Integer) As Button
         Dim openNote() As Integer = {0, 5, 10, 3, 7}
-        Return NewButton(noteNames((openNote(stringNumber) + fret) Mod 12), 10 + fret * 64, 10 + (4 - stringNumber) * 30, 62, 28)
+        Dim row() As Integer = {3, 2, 1, 0, 4}
+        Return NewButton(noteNames((openNote(stringNumber) + fret) Mod 12), 10 + fret * 64, 10 + row(stringNumber) * 30, 62, 28)
     End Function
 
     Private Function Marker(ByVal fret As Integer, ByVal part As Integer, ByVal parts As Integer) As Button
