@@ -527,17 +527,17 @@ Partial Public Class Form1
             PrintLine(myfile, "http://www.guitar.northwindmusic.example")
 
             FileClose(myfile)
+
+            Try
+                ' Opens the written file with the shell's default program for its type. Any exception
+                ' here is caught and reported in a message box.
+                Process.Start(ln)
+            Catch myerror As Exception
+                MessageBox.Show("Unable to open text file?         ", "Unable to open file", MessageBoxButtons.OK, MessageBoxIcon.Question)
+            End Try
+
+            MessageBox.Show("Text File Created", "Text File Created", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
-
-        Try
-            ' Opens the written file with the shell's default program for its type. Any exception
-            ' here is caught and reported in a message box.
-            Process.Start(ln)
-        Catch myerror As Exception
-            MessageBox.Show("Unable to open text file?         ", "Unable to open file", MessageBoxButtons.OK, MessageBoxIcon.Question)
-        End Try
-
-        MessageBox.Show("Text File Created", "Text File Created", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
     End Sub
 
