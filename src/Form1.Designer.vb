@@ -151,6 +151,7 @@ Partial Public Class Form1
     Private Function NewButton(ByVal caption As String, ByVal x As Integer, ByVal y As Integer, ByVal w As Integer, ByVal h As Integer) As Button
         NewButton = New Button
         NewButton.BackgroundImageLayout = ImageLayout.Stretch
+        AddHandler NewButton.BackgroundImageChanged, AddressOf BackgroundImage_Changed
         Place(NewButton, caption, x, y, w, h)
     End Function
 

@@ -1,6 +1,16 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
+    ' showme and playscale load a new image for every change of a button's background. The one
+    ' it replaces is disposed here, so old images hold no handle or file lock.
+    Private ReadOnly shownImages As New Dictionary(Of Control, Image)
+
+    Private Sub BackgroundImage_Changed(ByVal sender As Object, ByVal e As EventArgs)
+        Dim item As Control = CType(sender, Control)
+        If shownImages.ContainsKey(item) Then shownImages(item).Dispose()
+        shownImages(item) = item.BackgroundImage
+    End Sub
+
     ''' <summary>
     ''' showme repaints every option group from its Boolean flag and changes no flag, so calling it
     ''' again always gives the same picture for the same flags. When a flag is True its tiles get
