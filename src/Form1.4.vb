@@ -8,9 +8,9 @@ Partial Public Class Form1
     Dim regvalue As String
     ''' <summary>
     ''' Path prefix that every sound file name is appended to with no separator, e.g.
-    ''' "C:\dravitix\bgmm\2" &amp; "b0.wav" gives "C:\dravitix\bgmm\22b0.wav"-style names. Here that
-    ''' is "C:\dravitix\bgmm\2b0.wav". Until a menu item sets it, it is Nothing, and Nothing &amp;
-    ''' "b0.wav" is just "b0.wav", which resolves against the current directory.
+    ''' "C:\dravitix\bgmm\2" &amp; "b0.wav" gives "C:\dravitix\bgmm\2b0.wav". Until a menu item
+    ''' sets it, it is Nothing, and Nothing &amp; "b0.wav" is just "b0.wav", which resolves against
+    ''' the current directory.
     ''' </summary>
     Dim starttone As String
 
@@ -23,7 +23,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Plays every enabled pitch class twice, ascending from B to A#. The first pass uses files b0
     ''' through as1 and the second uses b1 through as2, for 24 possible steps in fixed order. Each
-    ''' step lights the shared piano key (Button92 to Button103) yellow and puts stringplay.ccp on
+    ''' step lights the note's toggle (Button92 to Button103) yellow and puts stringplay.ccp on
     ''' that step's own fret button, plays the sound, waits, and then puts both back to Orchid and
     ''' dot1.ccp. All of it runs on the UI thread, so the form takes no input until the scale ends.
     ''' </summary>
@@ -38,7 +38,7 @@ Partial Public Class Form1
             Button99.BackColor = Color.Yellow
             Button99.Show()
             ' Refresh forces a repaint now. The Sleep below blocks the message loop, so without it
-            ' the yellow key would only be painted after the whole scale had finished.
+            ' the yellow toggle would only be painted after the whole scale had finished.
             Button99.Refresh()
             Button89.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/stringplay.ccp")
             Button89.Refresh()
@@ -49,8 +49,8 @@ Partial Public Class Form1
             ' Holds the highlight for 750 ms per step. With all twelve flags set, the 24 steps
             ' block for 24 × 750 = 18 000 ms.
             Sleep(750)
-            ' Resets the key and fret before the next step, so only one key and one fret are lit
-            ' at a time.
+            ' Resets the toggle and fret before the next step, so only one toggle and one fret
+            ' are lit at a time.
             Button99.BackColor = Color.Orchid
             Button99.Show()
             Button99.Refresh()
@@ -237,7 +237,7 @@ Partial Public Class Form1
             Button2.Refresh()
         End If
 
-        ' Second pass. The same key buttons light again, but each note uses a different fret
+        ' Second pass. The same toggles light again, but each note uses a different fret
         ' button and the file digit is one higher (b1, c1 ... as2).
         If b = True Then
             Button99.BackColor = Color.Yellow

@@ -12,7 +12,7 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' showme repaints every option group from its Boolean flag and changes no flag, so calling it
+    ''' showme repaints every note from its Boolean flag and changes no flag, so calling it
     ''' again always gives the same picture for the same flags. When a flag is True its tiles get
     ''' dot1.ccp, its picture button gets p2.ccp or pb2.ccp, and its toggle button turns Orchid with
     ''' black text. When False, the tiles get string.ccp, the picture button gets p1.ccp or pb1.ccp,
@@ -20,11 +20,9 @@ Partial Public Class Form1
     ''' </summary>
     Sub showme()
         ' Each group is a pair of If blocks on one flag, True then False. A Boolean is always one
-        ' or the other, so exactly one block of each pair runs. Fabric uses enote, toggle Button92
+        ' or the other, so exactly one block of each pair runs. E uses enote, toggle Button92
         ' and picture Button109.
         If enote = True Then
-            'fabric
-
             Button85.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             ' Every image comes from a fixed path on drive C. If a file is missing or unreadable,
             ' Image.FromFile throws, and every group after that point keeps its old look.
@@ -58,11 +56,9 @@ Partial Public Class Form1
         End If
 
 
-        ' Rangehood uses f, toggle Button93 and picture Button110. A five-tile group like this has
+        ' F uses f, toggle Button93 and picture Button110. A five-tile group like this has
         ' no blank tile, so all five go to string.ccp when off.
         If f = True Then
-            'rangehood
-
             Button1.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button75.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button18.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
@@ -93,8 +89,6 @@ Partial Public Class Form1
         ' picture button between pb1.ccp and pb2.ccp; the other flags use p1.ccp and p2.ccp. Keep
         ' that pairing when adding a group, or the picture will not match its kind.
         If fsh = True Then
-            'shelf
-
             Button9.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button68.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button25.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
@@ -119,11 +113,9 @@ Partial Public Class Form1
             Button94.ForeColor = Color.White
         End If
 
-        ' Blind uses g, toggle Button95 and picture Button111. It has six tiles, so Button88 is
+        ' G uses g, toggle Button95 and picture Button111. It has six tiles, so Button88 is
         ' the one that goes blank when off.
         If g = True Then
-            'blind
-
             Button16.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button61.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button32.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
@@ -153,8 +145,6 @@ Partial Public Class Form1
 
         ' gsh uses toggle Button96 and picture Button118, with five tiles and the pb images.
         If gsh = True Then
-            'spread 
-
             Button23.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button54.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button39.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
@@ -181,11 +171,9 @@ Partial Public Class Form1
 
         End If
 
-        ' Cabinet a uses toggle Button97 and picture Button112. It has six tiles, and Button86
+        ' A uses a, toggle Button97 and picture Button112. It has six tiles, and Button86
         ' goes blank when off.
         If a = True Then
-            'cabinet
-
             Button30.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button47.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button82.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
@@ -213,8 +201,6 @@ Partial Public Class Form1
         End If
         ' ash uses toggle Button98 and picture Button119, with five tiles and the pb images.
         If ash = True Then
-            'shelf
-
             Button37.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button2.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button74.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
@@ -238,11 +224,9 @@ Partial Public Class Form1
             Button98.ForeColor = Color.White
 
         End If
-        ' Cabinet b uses toggle Button99 and picture Button113. It has six tiles, and Button89
+        ' B uses b, toggle Button99 and picture Button113. It has six tiles, and Button89
         ' goes blank when off.
         If b = True Then
-            'cabinet
-
             Button84.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button10.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button67.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
@@ -272,8 +256,6 @@ Partial Public Class Form1
         ' set in the True block and again in the False block, so they always show the same image;
         ' change them together. The toggle is Button100.
         If c = True Then
-            'fridge 
-
             Button76.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button17.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button60.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
@@ -301,8 +283,6 @@ Partial Public Class Form1
         End If
         ' csh uses toggle Button101 and picture Button115, with five tiles and the pb images.
         If csh = True Then
-            'fridge
-
             Button69.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button24.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button53.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
@@ -328,11 +308,9 @@ Partial Public Class Form1
         End If
 
 
-        ' Pantry uses d, toggle Button102 and picture Button108. It has six tiles, and Button87
+        ' D uses d, toggle Button102 and picture Button108. It has six tiles, and Button87
         ' goes blank when off.
         If d = True Then
-            'pantry
-
             Button62.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button31.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button46.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
@@ -364,8 +342,6 @@ Partial Public Class Form1
         ' dsh uses toggle Button103 and picture Button116, with five tiles and the pb images. This
         ' is the last group, so a failed image load anywhere above leaves it unpainted.
         If dsh = True Then
-            'Shelf
-
             Button55.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button38.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
             Button3.BackgroundImage = Image.FromFile("c:/dravitix/bgmm/dot1.ccp")
@@ -394,8 +370,8 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Button85, Button92 and Button48 all call eclicked, so clicking either fabric tile does the
-    ''' same as clicking the fabric toggle. Button85 is the tile that shows blank.ccp when enote is
+    ''' Button85, Button92 and Button48 all call eclicked, so clicking either E tile does the
+    ''' same as clicking the E toggle. Button85 is the tile that shows blank.ccp when enote is
     ''' False, and it still takes clicks.
     ''' </summary>
     Private Sub Button85_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button85.Click
@@ -541,7 +517,7 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Button86 is the last cabinet tile and shows blank.ccp when a is False, yet it still calls
+    ''' Button86 is the last A tile and shows blank.ccp when a is False, yet it still calls
     ''' aclicked, like Button30 and Button97.
     ''' </summary>
     Private Sub Button86_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button86.Click
