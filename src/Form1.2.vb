@@ -330,8 +330,7 @@ Partial Public Class Form1
 
     Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem7.Click
         Dim myfile As Integer
-        Dim ln, ln2, line, sreplace As String
-        Dim ln3, ln4 As String
+        Dim ln, line As String
 
         Dim fulllist As String
         fulllist = " "
@@ -416,7 +415,6 @@ Partial Public Class Form1
         saveFileDialog1.ShowDialog()
         If saveFileDialog1.FileName <> "" Then
             myfile = FreeFile()
-            sreplace = saveFileDialog1.FileName
             ' ".gmm.txt" is always appended to the chosen name. A name already ending in that
             ' suffix gets it twice, for example "blues.gmm.txt.gmm.txt".
             ln = saveFileDialog1.FileName + ".gmm.txt"
@@ -594,17 +592,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
-        Dim myfile As Integer
-        Dim ln As String
-
         Dim value As Single
 
         ' The labels are shown before the dialog opens, so they stay visible even if the user
         ' cancels.
         Label17.Visible = True
         Label18.Visible = True
-
-        ln = ""
 
         Dim openFileDialog1 As New OpenFileDialog()
 
@@ -614,10 +607,7 @@ Partial Public Class Form1
         openFileDialog1.ShowDialog()
 
         If openFileDialog1.FileName <> "" Then
-            myfile = FreeFile()
-
-            ln = openFileDialog1.FileName
-            Label18.Text = ln
+            Label18.Text = openFileDialog1.FileName
             Dim st1 As System.IO.FileStream
             st1 = openFileDialog1.OpenFile
 
@@ -672,13 +662,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
-        Dim myfile As Integer
-        Dim ln As String
-
-        Dim value As Single
-
-        ln = ""
-
         Dim saveFileDialog1 As New SaveFileDialog()
 
         saveFileDialog1.Filter = "Bass Guitar Mode Maker scale  *.gs2|*.gs2"
@@ -687,9 +670,6 @@ Partial Public Class Form1
         saveFileDialog1.ShowDialog()
 
         If saveFileDialog1.FileName <> "" Then
-            myfile = FreeFile()
-
-            ln = saveFileDialog1.FileName
             Dim st1 As System.IO.FileStream
             ' OpenFile creates or overwrites the chosen file. Exactly twelve bytes are written,
             ' one per pitch class.

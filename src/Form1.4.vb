@@ -1,4 +1,3 @@
-Imports Microsoft.Win32
 Imports System.Drawing
 Imports System.Windows.Forms
 
